@@ -625,12 +625,12 @@ Public Class WatermarkImage_MainForm
     End Sub
 
     ''' <summary>
-    ''' Everything before the last backslash: "D:\out\a\b.jpg" gives "D:\out\a". The path must
-    ''' contain a backslash, or Substring gets -1 and throws.
+    ''' Everything before the last directory separator: "D:\out\a\b.jpg" gives "D:\out\a". The
+    ''' path must contain a separator, or Substring gets -1 and throws.
     ''' </summary>
     Private Function OnlyDir(ByVal PathWithFile As String) As String
         Dim Path As String
-        Path = PathWithFile.Substring(0, PathWithFile.LastIndexOf("\"))
+        Path = PathWithFile.Substring(0, PathWithFile.LastIndexOf(IO.Path.DirectorySeparatorChar))
         OnlyDir = Path
     End Function
 
@@ -648,22 +648,22 @@ Public Class WatermarkImage_MainForm
         If CheckBox_MaintainDirStructure.Checked Then
             endFilename = filenameandpath.Substring(TextBox_SourcePath.Text.Length)
         Else
-            ' The leading backslash is kept, so only the file name lands directly in the
+            ' The leading separator is kept, so only the file name lands directly in the
             ' destination folder.
-            endFilename = filenameandpath.Substring(filenameandpath.LastIndexOf("\"))
+            endFilename = filenameandpath.Substring(filenameandpath.LastIndexOf(IO.Path.DirectorySeparatorChar))
         End If
         neededSlash = True
         ' The destination text must not be empty, or Substring is called with -1 and throws.
-        ' neededSlash stays True when the destination already ends in a backslash, and then
+        ' neededSlash stays True when the destination already ends in a separator, and then
         ' nothing is appended.
-        If TextBox_DestinationPath.Text.Substring(TextBox_DestinationPath.Text.Length - 1, 1) <> "\" Then
+        If TextBox_DestinationPath.Text.Substring(TextBox_DestinationPath.Text.Length - 1, 1) <> IO.Path.DirectorySeparatorChar Then
             neededSlash = False
         End If
-        If Not (neededSlash) Then endPath = endPath & "\"
+        If Not (neededSlash) Then endPath = endPath & IO.Path.DirectorySeparatorChar
         endPath = endPath & endFilename
-        ' The suffix starts with a backslash, so "D:\out" & "\" & "\a\b.jpg" first gives
+        ' The suffix starts with a separator, so "D:\out" & "\" & "\a\b.jpg" first gives
         ' "D:\out\\a\b.jpg"; this collapses the pair.
-        endPath = endPath.Replace("\\", "\")
+        endPath = endPath.Replace(IO.Path.DirectorySeparatorChar & IO.Path.DirectorySeparatorChar, IO.Path.DirectorySeparatorChar)
         filenamePathFromToTo = endPath
     End Function
 
