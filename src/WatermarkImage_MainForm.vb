@@ -148,7 +148,7 @@ Public Class WatermarkImage_MainForm
                 ' Each check can only clear showImage, so the bitmap is built only when the font,
                 ' colour and size checks all pass.
                 If showImage Then
-                    If ComboBox_Font.SelectedIndex > 0 Then
+                    If ComboBox_Font.SelectedIndex >= 0 Then
                         strFont = ComboBox_Font.SelectedItem.ToString
                     Else
                         showImage = False
