@@ -706,11 +706,11 @@ Public Class WatermarkImage_MainForm
                         Else
                             large = yfactor
                         End If
-                        ' Assigning the Double to an Integer rounds to the nearest whole pixel,
-                        ' with halves going to the even number.
-                        w = bmpImage.Width / large
-                        h = bmpImage.Height / large
                     End If
+                    ' Assigning the Double to an Integer rounds to the nearest whole pixel,
+                    ' with halves going to the even number.
+                    w = bmpImage.Width / large
+                    h = bmpImage.Height / large
                 End If
 
                 ' The 24bpp format has no alpha channel, so any transparency in the source is
