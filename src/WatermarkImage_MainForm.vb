@@ -922,6 +922,9 @@ Public Class WatermarkImage_MainForm
             setup.LoadSetup(OpenFileDialog.FileName)
             setup.isInitialising = True
             LoadSetupInformation()
+            setup.isInitialising = False
+            renderPreviewOfWatermarkImage()
+            updateSourceImagesLocated()
         End If
     End Sub
 
