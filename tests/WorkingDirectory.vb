@@ -37,6 +37,22 @@ Public MustInherit Class WorkingDirectory
         Return form
     End Function
 
+    ''' <summary>
+    ''' Answers the next file dialog as a user does: types the full file name into its name box and
+    ''' presses Open or Save. The timer ticks inside the dialog's own message loop.
+    ''' </summary>
+    Protected Sub AnswerFileDialog(fileName As String)
+        Dim t As New Timer() With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               t.Stop()
+                               Dim dialog As Form = Application.OpenForms(Application.OpenForms.Count - 1)
+                               Dim controls = dialog.Controls.Cast(Of Control)()
+                               controls.OfType(Of ComboBox)().Last(Function(c) c.GetType() Is GetType(ComboBox)).Text = fileName
+                               controls.OfType(Of Button)().First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
+                           End Sub
+        t.Start()
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Directory.SetCurrentDirectory(previous)
         Try
