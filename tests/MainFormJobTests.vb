@@ -56,7 +56,7 @@ Public Class MainFormJobTests
         Dim form = OpenMainForm()
         form.RadioButton_UseImage.Checked = True
         Dim mark = MakeImage("mark.png", 12, 8, Color.Red)
-        AnswerFileDialog(mark)
+        AnswerFileDialog("Open", mark)
         form.Button_WatermarkImageSelect.PerformClick()
         Assert.Equal(mark, form.TextBox_WatermarkImagePath.Text)
         Assert.Equal(New Size(12, 8), form.PictureBox_WatermarkImage.Image.Size)
@@ -157,7 +157,7 @@ Public Class MainFormJobTests
         form.TextBox_SourcePath.Text = Path.Combine(Dir, "in")
         form.NumericUpDown_TextSize.Value = 42
         Dim saved = Path.Combine(Dir, "mine.wmi")
-        AnswerFileDialog(saved)
+        AnswerFileDialog("Save As", saved)
         form.SaveAsToolStripMenuItem.PerformClick()
         Assert.Contains("<NumericUpDown_TextSize>42</NumericUpDown_TextSize>", File.ReadAllText(saved))
 
@@ -169,7 +169,7 @@ Public Class MainFormJobTests
         form.CheckBox_SourceIncludeSubDir.Checked = True
         Assert.Equal("Located 2 images", form.Label_SourceImagesLocated.Text)
 
-        AnswerFileDialog(saved)
+        AnswerFileDialog("Open", saved)
         form.OpenToolStripMenuItem.PerformClick()
         Assert.Equal(Path.Combine(Dir, "in"), form.TextBox_SourcePath.Text)
         Assert.Equal(42D, form.NumericUpDown_TextSize.Value)

@@ -38,19 +38,32 @@ Public MustInherit Class WorkingDirectory
     End Function
 
     ''' <summary>
-    ''' Answers the next file dialog as a user does: types the full file name into its name box and
-    ''' presses Open or Save. The timer ticks inside the dialog's own message loop.
+    ''' Acts on the next window with this title (a dialog or message box) as a user does. The timer
+    ''' ticks inside that window's own message loop.
     ''' </summary>
-    Protected Sub AnswerFileDialog(fileName As String)
-        Dim t As New Timer() With {.Interval = 100}
+    Protected Sub Answer(title As String, act As Action(Of Form))
+        Dim t As New Timer() With {.Interval = 50}
         AddHandler t.Tick, Sub()
-                               t.Stop()
-                               Dim dialog As Form = Application.OpenForms(Application.OpenForms.Count - 1)
-                               Dim controls = dialog.Controls.Cast(Of Control)()
-                               controls.OfType(Of ComboBox)().Last(Function(c) c.GetType() Is GetType(ComboBox)).Text = fileName
-                               controls.OfType(Of Button)().First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
+                               Dim window As Form = Application.OpenForms(Application.OpenForms.Count - 1)
+                               If window.Text = title Then
+                                   t.Stop()
+                                   act(window)
+                               End If
                            End Sub
         t.Start()
+    End Sub
+
+    ''' <summary>Presses the button with this text in a window.</summary>
+    Protected Shared Sub Press(window As Form, buttonText As String)
+        window.Controls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = buttonText).PerformClick()
+    End Sub
+
+    ''' <summary>Types the full file name into a file dialog's name box and presses its Open or Save button.</summary>
+    Protected Sub AnswerFileDialog(title As String, fileName As String)
+        Answer(title, Sub(dialog)
+                          dialog.Controls.OfType(Of ComboBox)().Last(Function(c) c.GetType() Is GetType(ComboBox)).Text = fileName
+                          Press(dialog, If(title = "Save As", "Save", "Open"))
+                      End Sub)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
