@@ -18,11 +18,11 @@ Public Class MainFormJobTests
         Return form
     End Function
 
-    ''' <summary>An image watermark: a solid red square, with a key colour that it does not hold.</summary>
-    Private Sub UseRedImageMark(form As WatermarkImage_MainForm, size As Integer)
+    ''' <summary>An image watermark: a solid red 10x10 square, with a key colour that it does not hold.</summary>
+    Private Sub UseRedImageMark(form As WatermarkImage_MainForm)
         form.RadioButton_UserDefinedColor.Checked = True
         form.TextBox_WatermarkTransperancyColor.Text = "#00FF00"
-        form.TextBox_WatermarkImagePath.Text = MakeImage("mark.png", size, size, Color.Red)
+        form.TextBox_WatermarkImagePath.Text = MakeImage("mark.png", 10, 10, Color.Red)
         form.RadioButton_UseImage.Checked = True
     End Sub
 
@@ -39,7 +39,7 @@ Public Class MainFormJobTests
     <Fact>
     Public Sub DestinationKeepsOrFlattensTheDirectoryStructure()
         Dim form = FormWithSourceAndDestination()
-        UseRedImageMark(form, 10)
+        UseRedImageMark(form)
         form.CheckBox_MaintainDirStructure.Checked = True
         form.Button_RunCancel.PerformClick()
         Assert.True(File.Exists(Path.Combine(Dir, "out", "sub", "b.png")))
@@ -82,7 +82,7 @@ Public Class MainFormJobTests
     <Fact>
     Public Sub PreviewMarksTheFirstImageInMemoryOnly()
         Dim form = FormWithSourceAndDestination()
-        UseRedImageMark(form, 10)
+        UseRedImageMark(form)
         form.RadioButton_LR.Checked = True
         form.Button_WatermarkPreview.PerformClick()
         Dim preview = CType(form.PictureBox_Preview.Image, Bitmap)
@@ -140,7 +140,7 @@ Public Class MainFormJobTests
     <Fact>
     Public Sub StopEndsTheRunBeforeTheNextFile()
         Dim form = FormWithSourceAndDestination()
-        UseRedImageMark(form, 10)
+        UseRedImageMark(form)
         AddHandler form.Label_MainProgressStatus.TextChanged,
             Sub() If form.Label_MainProgressStatus.Text = "(1/3)" Then form.Button_RunCancel.PerformClick()
         form.Button_RunCancel.PerformClick()
