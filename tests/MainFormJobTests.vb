@@ -18,14 +18,6 @@ Public Class MainFormJobTests
         Return form
     End Function
 
-    ''' <summary>An image watermark: a solid red 10x10 square, with a key colour that it does not hold.</summary>
-    Private Sub UseRedImageMark(form As WatermarkImage_MainForm)
-        form.RadioButton_UserDefinedColor.Checked = True
-        form.TextBox_WatermarkTransperancyColor.Text = "#00FF00"
-        form.TextBox_WatermarkImagePath.Text = MakeImage("mark.png", 10, 10, Color.Red)
-        form.RadioButton_UseImage.Checked = True
-    End Sub
-
     <Fact>
     Public Sub ListsSourceImagesWithAndWithoutSubDirectories()
         Dim form = FormWithSourceAndDestination()

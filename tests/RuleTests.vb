@@ -52,10 +52,7 @@ Public Class RuleTests
         Dim form = OpenMainForm()
         form.TextBox_SourcePath.Text = Path.GetDirectoryName(MakeImage("in/a.png", 200, 100, Color.Blue))
         form.CheckBox_SourceIncludeSubDir.Checked = True
-        form.RadioButton_UserDefinedColor.Checked = True
-        form.TextBox_WatermarkTransperancyColor.Text = "#00FF00"
-        form.TextBox_WatermarkImagePath.Text = MakeImage("mark.png", 10, 10, Color.Red)
-        form.RadioButton_UseImage.Checked = True
+        UseRedImageMark(form)
         setControls(form)
         form.Button_WatermarkPreview.PerformClick()
         Dim result = CType(form.PictureBox_Preview.Image, Bitmap)

@@ -37,6 +37,14 @@ Public MustInherit Class WorkingDirectory
         Return form
     End Function
 
+    ''' <summary>An image watermark: a solid red 10x10 square, with a key colour that it does not hold.</summary>
+    Protected Sub UseRedImageMark(form As WatermarkImage_MainForm)
+        form.RadioButton_UserDefinedColor.Checked = True
+        form.TextBox_WatermarkTransperancyColor.Text = "#00FF00"
+        form.TextBox_WatermarkImagePath.Text = MakeImage("mark.png", 10, 10, Color.Red)
+        form.RadioButton_UseImage.Checked = True
+    End Sub
+
     ''' <summary>
     ''' Acts on the next window with this title (a dialog or message box) as a user does. The timer
     ''' ticks inside that window's own message loop.
