@@ -416,12 +416,13 @@ Public Class WatermarkImage_MainForm
 
         watermark_bm2 = New Bitmap(watermark_bm.Width, watermark_bm.Height)
         watermark_bm2.SetResolution(72, 72)
-        ' Every pixel is copied with the same alpha and its own colour, so the whole mark fades
-        ' evenly before the key colour is removed.
+        ' Every pixel is copied with the same alpha and its own colour (a fully transparent one as
+        ' Color.Transparent, white), so the whole mark fades evenly before the key colour is removed.
         For j = 0 To watermark_bm.Height - 1
             For i = 0 To watermark_bm.Width - 1
                 'step 4: get color value and make it semi transparent
                 from_pixel = watermark_bm.GetPixel(i, j)
+                If from_pixel.A = 0 Then from_pixel = Color.Transparent
                 If Not (from_pixel.R = 255) Then
                     from_pixel = from_pixel
                 End If
@@ -445,9 +446,6 @@ Public Class WatermarkImage_MainForm
         ' DrawImage with only a position sizes the mark from its resolution, so the 72 dpi set
         ' above affects how large it lands. A negative x or y clips the mark at the image edge.
         result_graphics.DrawImage(watermark_bm2, x, y)
-        ' doMarking builds the next watermark from PictureBox_WatermarkImage.Image, so the bitmap
-        ' set here is the source for the following call.
-        PictureBox_WatermarkImage.Image = watermark_bm2
     End Sub
 
     Private Sub RadioButton_UL_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton_UL.CheckedChanged
