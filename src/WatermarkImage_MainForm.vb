@@ -439,6 +439,7 @@ Public Class WatermarkImage_MainForm
             watermark_bm2.MakeTransparent(HexToColor(TextBox_WatermarkTransperancyColor.Text))
         End If
         watermark_bm2.SetResolution(72, 72)
+        If (result_bm.PixelFormat And Imaging.PixelFormat.Indexed) <> 0 Then result_bm = New Bitmap(result_bm)
         result_graphics = Graphics.FromImage(result_bm)
 
         result_graphics.PageUnit = System.Drawing.GraphicsUnit.Pixel
