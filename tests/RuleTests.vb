@@ -124,4 +124,71 @@ Public Class RuleTests
         Assert.Equal(Color.Blue.ToArgb(), keyed.GetPixel(2, 2).ToArgb())
         form.Close()
     End Sub
+
+    ''' <summary>Runs Start over in/ into out/ with resizing off and the mark at upper left.</summary>
+    Private Sub RunWithoutResizing(form As WatermarkImage_MainForm)
+        form.TextBox_SourcePath.Text = Path.Combine(Dir, "in")
+        form.CheckBox_SourceIncludeSubDir.Checked = True
+        form.TextBox_DestinationPath.Text = Path.Combine(Dir, "out")
+        form.CheckBox_ResizeImages.Checked = False
+        form.RadioButton_UL.Checked = True
+        form.Button_RunCancel.PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub UserDefinedColorRemovesTheKeyWithoutABoxAroundTheMark()
+        MakeImage("in/a.png", 200, 100, Color.Blue)
+        MakeImage("in/b.png", 200, 100, Color.Blue)
+        Dim form = OpenMainForm()
+        form.RadioButton_UserDefinedColor.Checked = True
+        form.TextBox_WatermarkTransperancyColor.Text = "#FFFFFF"
+        form.NumericUpDown_WatermarkTransperancyPercent.Value = 25
+        form.RadioButton_UseText.Checked = True
+        form.TextBox_TextColor.Text = "#FF0000"
+        form.NumericUpDown_TextSize.Value = 30
+        form.TextBox_WatermarkText.Text = "W"
+        form.ComboBox_Font.SelectedIndex = 0
+        Dim markSize = form.PictureBox_WatermarkImage.Image.Size
+        RunWithoutResizing(form)
+        Using result As New Bitmap(Path.Combine(Dir, "out", "b.png"))
+            ' Red over blue keeps R + B near 255; a dark box around the text lowers it.
+            Dim darkest = Enumerable.Range(0, markSize.Width * markSize.Height).Min(Function(i) CInt(result.GetPixel(i Mod markSize.Width, i \ markSize.Width).R) + result.GetPixel(i Mod markSize.Width, i \ markSize.Width).B)
+            Assert.InRange(darkest, 150, 510)
+        End Using
+
+        Dim mark As New Bitmap(20, 20)
+        Using g = Graphics.FromImage(mark)
+            g.Clear(Color.Lime)
+            g.FillRectangle(Brushes.Red, 5, 5, 10, 10)
+        End Using
+        mark.Save(Path.Combine(Dir, "mark-on-green.png"), Imaging.ImageFormat.Png)
+        form.TextBox_WatermarkTransperancyColor.Text = "#00FF00"
+        form.TextBox_WatermarkImagePath.Text = Path.Combine(Dir, "mark-on-green.png")
+        form.RadioButton_UseImage.Checked = True
+        form.RadioButton_Overwrite.Checked = True
+        RunWithoutResizing(form)
+        For Each name In {"a.png", "b.png"}
+            Using result As New Bitmap(Path.Combine(Dir, "out", name))
+                Assert.True(result.GetPixel(10, 10).R > 150)
+                ' Neither green nor white, only red and blue, in the mark's rectangle.
+                Assert.All(Enumerable.Range(0, 20 * 20), Sub(i) Assert.InRange(result.GetPixel(i Mod 20, i \ 20).G, 0, 100))
+            End Using
+        Next
+        form.Close()
+    End Sub
+
+    <Fact>
+    Public Sub GifSourceWithoutResizingIsMarkedAndWrittenAsJpeg()
+        MakeImage("in/a.gif", 200, 100, Color.Blue)
+        Dim form = OpenMainForm()
+        UseRedImageMark(form)
+        RunWithoutResizing(form)
+        Dim written = Path.Combine(Dir, "out", "a.gif")
+        Assert.Equal(New Byte() {&HFF, &HD8}, File.ReadAllBytes(written).Take(2))
+        Using result As New Bitmap(written)
+            Assert.True(result.GetPixel(5, 5).R > 150)
+            Assert.True(result.GetPixel(100, 50).B > 150)
+        End Using
+        form.Close()
+    End Sub
 End Class

@@ -16,7 +16,7 @@ Public MustInherit Class WorkingDirectory
         File.WriteAllText("WatermarkImage.ini", "<WatermarkImage><CheckBoxUpdateCheck>0</CheckBoxUpdateCheck></WatermarkImage>")
     End Sub
 
-    ''' <summary>Writes a solid-colour image of the given size and returns its path.</summary>
+    ''' <summary>Writes a solid-colour image of the given size (a .gif as GIF, else PNG) and returns its path.</summary>
     Protected Function MakeImage(relativePath As String, width As Integer, height As Integer, colour As Color) As String
         Dim fullPath As String = Path.Combine(Dir, relativePath)
         Directory.CreateDirectory(Path.GetDirectoryName(fullPath))
@@ -24,7 +24,7 @@ Public MustInherit Class WorkingDirectory
             Using g As Graphics = Graphics.FromImage(bm)
                 g.Clear(colour)
             End Using
-            bm.Save(fullPath, Imaging.ImageFormat.Png)
+            bm.Save(fullPath, If(fullPath.EndsWith(".gif"), Imaging.ImageFormat.Gif, Imaging.ImageFormat.Png))
         End Using
         Return fullPath
     End Function
