@@ -152,7 +152,7 @@ Public Class RuleTests
         RunWithoutResizing(form)
         Using result As New Bitmap(Path.Combine(Dir, "out", "b.png"))
             ' Red over blue keeps R + B near 255; a dark box around the text lowers it.
-            Dim darkest = Enumerable.Range(0, markSize.Width * markSize.Height).Min(Function(i) CInt(result.GetPixel(i Mod markSize.Width, i \ markSize.Width).R) + result.GetPixel(i Mod markSize.Width, i \ markSize.Width).B)
+            Dim darkest = Enumerable.Range(0, markSize.Width * markSize.Height).Select(Function(i) result.GetPixel(i Mod markSize.Width, i \ markSize.Width)).Min(Function(c) CInt(c.R) + c.B)
             Assert.InRange(darkest, 150, 510)
         End Using
 
