@@ -101,11 +101,11 @@ Public Class SetupClass
         ' Without a file name, the user is asked for one; cancelling returns False and nothing is
         ' written.
         If xmlFilename = "" Then
-            Dim OpenFileDialog1 As New OpenFileDialog()
+            Dim SaveFileDialog1 As New SaveFileDialog()
 
-            Dim result As DialogResult = OpenFileDialog1.ShowDialog()
+            Dim result As DialogResult = SaveFileDialog1.ShowDialog()
             If result = DialogResult.OK Then
-                xmlFilename = OpenFileDialog1.FileName
+                xmlFilename = SaveFileDialog1.FileName
             End If
 
         End If
@@ -122,6 +122,7 @@ Public Class SetupClass
         xmlFilename = filename
         Try
             xmlDoc.Load(filename)
+            success = True
         Catch ex As Exception
             'Create the root element and add it to the document
             xmlDoc.LoadXml(RootName)

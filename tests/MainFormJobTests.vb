@@ -155,6 +155,10 @@ Public Class MainFormJobTests
 
         form.NewToolStripMenuItem.PerformClick()
         Assert.Equal("", form.TextBox_SourcePath.Text)
+        Dim fresh = Path.Combine(Dir, "fresh.wmi")
+        AnswerFileDialog("Save As", fresh)
+        form.SaveToolStripMenuItem.PerformClick()
+        Assert.True(File.Exists(fresh))
         MakeImage("other/b.png", 20, 20, Color.Blue)
         MakeImage("other/c.png", 20, 20, Color.Blue)
         form.TextBox_SourcePath.Text = Path.Combine(Dir, "other")

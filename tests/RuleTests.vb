@@ -28,7 +28,7 @@ Public Class RuleTests
 
         Assert.True(setup.SaveSetup(Path.Combine(Dir, "s.wmi")))
         Dim loaded As New SetupClass()
-        loaded.LoadSetup(Path.Combine(Dir, "s.wmi"))
+        Assert.True(loaded.LoadSetup(Path.Combine(Dir, "s.wmi")))
         Assert.Equal("12", loaded.GetKeyValue("C"))
     End Sub
 

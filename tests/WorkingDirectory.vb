@@ -46,16 +46,17 @@ Public MustInherit Class WorkingDirectory
     End Sub
 
     ''' <summary>
-    ''' Acts on the next window with this title (a dialog or message box) as a user does. The timer
+    ''' Acts on the next modal window (a dialog or message box) as a user does when it has this
+    ''' title, and closes it when it has another, so the test fails instead of waiting. The timer
     ''' ticks inside that window's own message loop.
     ''' </summary>
     Protected Sub Answer(title As String, act As Action(Of Form))
         Dim t As New Timer() With {.Interval = 50}
         AddHandler t.Tick, Sub()
                                Dim window As Form = Application.OpenForms(Application.OpenForms.Count - 1)
-                               If window.Text = title Then
+                               If window.Modal Then
                                    t.Stop()
-                                   act(window)
+                                   If window.Text = title Then act(window) Else window.Close()
                                End If
                            End Sub
         t.Start()
