@@ -130,11 +130,12 @@ Public Class WatermarkImage_MainForm
 
     ''' <summary>
     ''' Refreshes the watermark preview box, which doMarking later uses as the mark. It does nothing
-    ''' while setup is still loading.
+    ''' while setup is still loading, and a watermark image file that is not there leaves the box
+    ''' as it is.
     ''' </summary>
     Public Sub renderPreviewOfWatermarkImage()
         If Not (setup.isInitialising) Then
-            If RadioButton_UseImage.Checked AndAlso TextBox_WatermarkImagePath.Text <> "" Then
+            If RadioButton_UseImage.Checked AndAlso My.Computer.FileSystem.FileExists(TextBox_WatermarkImagePath.Text) Then
                 Dim bmImage As New Bitmap(TextBox_WatermarkImagePath.Text)
                 PictureBox_WatermarkImage.Image = bmImage
             End If
@@ -203,7 +204,8 @@ Public Class WatermarkImage_MainForm
         iSizeX = objGraphics.MeasureString(strWatermarkText, objFont).Width
         iSizeY = objGraphics.MeasureString(strWatermarkText, objFont).Height
 
-        Dim textSize = New Size(iSizeX, iSizeY)
+        ' Empty text measures 0x0, which no Bitmap can have, so each side is at least one pixel.
+        Dim textSize = New Size(Math.Max(iSizeX, 1), Math.Max(iSizeY, 1))
         ' The 1x1 image is stretched to the measured size and then cleared to transparent below,
         ' so none of its content survives.
         bmImageWatermark = New Bitmap(bmImageWatermark, textSize)
@@ -222,7 +224,7 @@ Public Class WatermarkImage_MainForm
 
     ''' <summary>
     ''' Turns "#RRGGBB" or "RRGGBB" into an opaque colour; "#FF8000" gives R=255, G=128, B=0.
-    ''' Anything shorter than six characters returns black.
+    ''' Fewer than six characters besides the "#" return black.
     ''' </summary>
     Function HexToColor(HexColor As String) As Color
         Dim rInteger, gInteger, bInteger As Double
@@ -230,13 +232,13 @@ Public Class WatermarkImage_MainForm
 
         Dim MyHex As String = HexColor
 
+        ' The "#" is removed before the length check and the slicing, so the three Substring
+        ' calls read positions 0, 2 and 4 of the bare digits.
+        MyHex = MyHex.Replace("#", "")
+
         If MyHex.Length < 6 Then
             Return Color.FromArgb(0, 0, 0)
         End If
-
-        ' The "#" is removed before slicing, so the three Substring calls read positions 0, 2 and
-        ' 4 of the bare digits.
-        MyHex = Replace(MyHex, "#", "")
 
         rInteger = Val("&H" & MyHex.Substring(0, 2))
         gInteger = Val("&H" & MyHex.Substring(2, 2))
@@ -248,11 +250,12 @@ Public Class WatermarkImage_MainForm
     End Function
 
     ''' <summary>
-    ''' Marks the first listed file in memory for preview only; nothing is written to disk.
+    ''' Marks the first listed file in memory for preview only; nothing is written to disk. Without
+    ''' a mark in the watermark box there is nothing to preview.
     ''' </summary>
     Private Sub Button_WatermarkPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_WatermarkPreview.Click
         'if there are images selected preview watermark on top
-        If filesToConvert IsNot Nothing AndAlso (filesToConvert.Count > 0) Then
+        If filesToConvert IsNot Nothing AndAlso (filesToConvert.Count > 0) AndAlso PictureBox_WatermarkImage.Image IsNot Nothing Then
             'load image
             ProgressBar_Single.Value = 25
             bmpImage = New Bitmap(filesToConvert(0))
@@ -569,7 +572,8 @@ Public Class WatermarkImage_MainForm
             bRunning = False
             Button_RunCancel.Text = "Stopping"
         Else
-            If filesToConvert Is Nothing Then Exit Sub
+            ' A run needs listed files, a destination and a mark in the watermark box.
+            If filesToConvert Is Nothing OrElse TextBox_DestinationPath.Text = "" OrElse PictureBox_WatermarkImage.Image Is Nothing Then Exit Sub
             startRun()
             Button_RunCancel.Text = "Stop"
             bRunning = True

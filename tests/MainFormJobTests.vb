@@ -31,7 +31,14 @@ Public Class MainFormJobTests
     <Fact>
     Public Sub DestinationKeepsOrFlattensTheDirectoryStructure()
         Dim form = FormWithSourceAndDestination()
+        form.Button_RunCancel.PerformClick()
         UseRedImageMark(form)
+        form.TextBox_DestinationPath.Text = ""
+        form.Button_RunCancel.PerformClick()
+        Assert.Equal("(0/3)", form.Label_MainProgressStatus.Text)
+        Assert.False(Directory.Exists(Path.Combine(Dir, "out")))
+
+        form.TextBox_DestinationPath.Text = Path.Combine(Dir, "out")
         form.CheckBox_MaintainDirStructure.Checked = True
         form.Button_RunCancel.PerformClick()
         Assert.True(File.Exists(Path.Combine(Dir, "out", "sub", "b.png")))
@@ -68,12 +75,17 @@ Public Class MainFormJobTests
         Assert.True(mark.Height >= 30)
         Dim redPixels = Enumerable.Range(0, mark.Width * mark.Height).Count(Function(i) IsRed(mark.GetPixel(i Mod mark.Width, i \ mark.Width)))
         Assert.True(redPixels > 20)
+        form.TextBox_WatermarkText.Text = ""
+        Assert.Equal(0, CType(form.PictureBox_WatermarkImage.Image, Bitmap).GetPixel(0, 0).A)
         form.Close()
     End Sub
 
     <Fact>
     Public Sub PreviewMarksTheFirstImageInMemoryOnly()
         Dim form = FormWithSourceAndDestination()
+        Dim empty = form.PictureBox_Preview.Image
+        form.Button_WatermarkPreview.PerformClick()
+        Assert.Same(empty, form.PictureBox_Preview.Image)
         UseRedImageMark(form)
         form.RadioButton_LR.Checked = True
         form.Button_WatermarkPreview.PerformClick()

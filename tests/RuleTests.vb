@@ -8,6 +8,8 @@ Public Class RuleTests
         Assert.Equal(Color.FromArgb(255, 128, 0).ToArgb(), form.HexToColor("#FF8000").ToArgb())
         Assert.Equal(Color.FromArgb(255, 128, 0).ToArgb(), form.HexToColor("ff8000").ToArgb())
         Assert.Equal(Color.Black.ToArgb(), form.HexToColor("#FFF").ToArgb())
+        Assert.Equal(Color.Black.ToArgb(), form.HexToColor("#FFFFF").ToArgb())
+        Assert.Equal(Color.Black.ToArgb(), form.HexToColor("").ToArgb())
         form.Dispose()
     End Sub
 

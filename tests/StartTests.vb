@@ -5,7 +5,8 @@ Public Class StartTests
     Public Sub MainFormLoadsDefaultSetupAndShowsVersion()
         MakeImage("in/a.png", 40, 30, Color.Red)
         MakeImage("in/b.jpg", 40, 30, Color.Blue)
-        File.WriteAllText("default.wmi", "<WatermarkImage><TextBox_SourcePath>" & Path.Combine(Dir, "in") & "</TextBox_SourcePath></WatermarkImage>")
+        ' The stored watermark image has been moved away since.
+        File.WriteAllText("default.wmi", "<WatermarkImage><TextBox_SourcePath>" & Path.Combine(Dir, "in") & "</TextBox_SourcePath><RadioButton_UseImage>1</RadioButton_UseImage><TextBox_WatermarkImagePath>gone.png</TextBox_WatermarkImagePath></WatermarkImage>")
 
         Dim form = OpenMainForm()
 
