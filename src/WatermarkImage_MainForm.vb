@@ -120,6 +120,8 @@ Public Class WatermarkImage_MainForm
             Catch ex As Exception
             End Try
         End If
+        ' Open leaves its setup-file filter on the shared dialog; no filter lists every file again.
+        OpenFileDialog.Filter = ""
         DialogResult = OpenFileDialog.ShowDialog(Me)
         If DialogResult = Windows.Forms.DialogResult.OK Then
             TextBox_WatermarkImagePath.Text = OpenFileDialog.FileName
@@ -203,6 +205,7 @@ Public Class WatermarkImage_MainForm
         ' pixels.
         iSizeX = objGraphics.MeasureString(strWatermarkText, objFont).Width
         iSizeY = objGraphics.MeasureString(strWatermarkText, objFont).Height
+        objGraphics.Dispose()
 
         ' Empty text measures 0x0, which no Bitmap can have, so each side is at least one pixel.
         Dim textSize = New Size(Math.Max(iSizeX, 1), Math.Max(iSizeY, 1))
@@ -217,7 +220,8 @@ Public Class WatermarkImage_MainForm
         objGraphics.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAlias
         objGraphics.DrawString(strWatermarkText, objFont, New SolidBrush(HexToColor(strColor)), 0, 0)
         objGraphics.Flush()
-
+        objGraphics.Dispose()
+        objFont.Dispose()
 
         genBitmapFromText = bmImageWatermark
     End Function
@@ -258,7 +262,8 @@ Public Class WatermarkImage_MainForm
         If filesToConvert IsNot Nothing AndAlso (filesToConvert.Count > 0) AndAlso PictureBox_WatermarkImage.Image IsNot Nothing Then
             'load image
             ProgressBar_Single.Value = 25
-            bmpImage = New Bitmap(filesToConvert(0))
+            ' Read through memory, so the file is not held open and a run may write over it.
+            bmpImage = New Bitmap(New IO.MemoryStream(My.Computer.FileSystem.ReadAllBytes(filesToConvert(0))))
             doMarking()
             PictureBox_Preview.Image = bmpImage
         End If
@@ -450,6 +455,8 @@ Public Class WatermarkImage_MainForm
         ' DrawImage with only a position sizes the mark from its resolution, so the 72 dpi set
         ' above affects how large it lands. A negative x or y clips the mark at the image edge.
         result_graphics.DrawImage(watermark_bm2, x, y)
+        result_graphics.Dispose()
+        watermark_bm2.Dispose()
     End Sub
 
     Private Sub RadioButton_UL_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton_UL.CheckedChanged
@@ -565,6 +572,7 @@ Public Class WatermarkImage_MainForm
         Dim strFilename As String
         Dim strCurFolder As String
         Dim showImage As Boolean
+        Dim previousImage As Image
         ' The loop runs on the UI thread and calls DoEvents, so a second click re-enters this
         ' handler. That click only clears bRunning, and the running loop sees it before the next
         ' file.
@@ -603,7 +611,9 @@ Public Class WatermarkImage_MainForm
 
                 If showImage Then
 
-                    bmpImage = New Bitmap(strFilename)
+                    previousImage = bmpImage
+                    ' Read through memory, so the file is not held open while it is written over.
+                    bmpImage = New Bitmap(New IO.MemoryStream(My.Computer.FileSystem.ReadAllBytes(strFilename)))
                     ProgressBar_Single.Value = 25
                     System.Windows.Forms.Application.DoEvents()
                     doMarking()
@@ -619,6 +629,8 @@ Public Class WatermarkImage_MainForm
                     ' The output is always JPEG data, whatever the source extension, and it keeps
                     ' the mapped name.
                     bmpImage.Save(filenamePathFromToTo(strFilename), System.Drawing.Imaging.ImageFormat.Jpeg)
+                    ' The previous file's image is freed once the preview box no longer shows it.
+                    If previousImage IsNot Nothing AndAlso previousImage IsNot PictureBox_Preview.Image Then previousImage.Dispose()
                 End If
                 Label_MainProgressStatus.Text = "(" & iCount & "/" & filesToConvert.Count & ")"
                 System.Windows.Forms.Application.DoEvents()
@@ -730,6 +742,7 @@ Public Class WatermarkImage_MainForm
                 graphic.CompositingQuality = Drawing2D.CompositingQuality.HighQuality
 
                 graphic.DrawImage(bmpImage, New Rectangle(0, 0, w, h), 0, 0, bmpImage.Width, bmpImage.Height, Drawing.GraphicsUnit.Pixel)
+                graphic.Dispose()
                 memory = New System.IO.MemoryStream
                 resizedBitmap.Save(memory, Drawing.Imaging.ImageFormat.Jpeg)
                 ' The original is drawn into resizedBitmap before it is disposed, and bmpImage
@@ -793,6 +806,7 @@ Public Class WatermarkImage_MainForm
         System.Windows.Forms.Application.DoEvents()
 
         DrawWatermark(bmWatermark, bmpImage, x, y)
+        bmWatermark.Dispose()
     End Sub
 
     ''' <summary>
