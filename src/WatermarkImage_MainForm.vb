@@ -383,7 +383,7 @@ Public Class WatermarkImage_MainForm
         'check for updates
         Updatecheck()
 
-        Me.Text = Me.Text & " " & String.Format("{0}", My.Application.Info.Version.ToString())
+        Me.Text = Me.Text & " " & My.Application.Info.Version.ToString()
         'load settings from setup file
         LoadSetupInformation()
         setup.isInitialising = False
@@ -548,7 +548,7 @@ Public Class WatermarkImage_MainForm
             NewVersion = My.Computer.FileSystem.ReadAllText("version.txt")
             ' This is an exact string comparison, so any difference, including whitespace in the
             ' file, counts as a new version.
-            If (NewVersion <> String.Format("{0}", My.Application.Info.Version.ToString())) Then
+            If (NewVersion <> My.Application.Info.Version.ToString()) Then
                 ' Windows Forms controls must be used from the thread that created them, so the
                 ' alert is marshalled to the UI thread.
                 If (Me.InvokeRequired) Then
@@ -560,8 +560,6 @@ Public Class WatermarkImage_MainForm
             End If
             My.Computer.FileSystem.DeleteFile("version.txt")
         Catch ex As Exception
-            Dim TEmpception As Exception
-            TEmpception = ex
         End Try
     End Sub
 
@@ -644,9 +642,7 @@ Public Class WatermarkImage_MainForm
     ''' path must contain a separator, or Substring gets -1 and throws.
     ''' </summary>
     Private Function OnlyDir(ByVal PathWithFile As String) As String
-        Dim Path As String
-        Path = PathWithFile.Substring(0, PathWithFile.LastIndexOf(IO.Path.DirectorySeparatorChar))
-        OnlyDir = Path
+        OnlyDir = PathWithFile.Substring(0, PathWithFile.LastIndexOf(IO.Path.DirectorySeparatorChar))
     End Function
 
     ''' <summary>
